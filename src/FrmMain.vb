@@ -202,7 +202,7 @@ l2:     If i <> 0 Then
         If e.Control Then
             ' Ctrl+F on an empty box is ignored; TxtFocus tells the find dialog which box to
             ' search.
-            If e.KeyValue = Keys.F Or e.KeyValue = 102 Then
+            If e.KeyCode = Keys.F Then
                 If Not TxtBox.TextLength = 0 Then
                     TxtFocus = TxtBox
                     DialogFind.Show()
@@ -340,13 +340,13 @@ start:      While True
                 ' every later line of this run.
                 If IsNothing(strSrcLanguage) Then
                     strSrcLanguage = FindLanguage(strSegArray(i))
+                    ' With no reply from the service the method ends without calling Info_Event, so
+                    ' the second box keeps its old text.
+                    If IsNothing(strSrcLanguage) Then GoTo 2
                     If strSrcLanguage.Contains("54009") Then
                         strRet = strSrcLanguage
                         Exit While
                     End If
-                    ' With no detected language the method ends without calling Info_Event, so the
-                    ' second box keeps its old text.
-                    If IsNothing(strSrcLanguage) Then GoTo 2
                 End If
 
                 ' 翻译这段字幕
@@ -376,8 +376,8 @@ start:      While True
         strDstLanguage = CombLanguage.Text
         Dim thread_UiAutomation As New System.Threading.Thread(AddressOf DoTranslate)
         InitTranslate()
-        thread_UiAutomation.Start()
         strSrcLanguage = Nothing    ' 仅第一次
+        thread_UiAutomation.Start()
     End Sub
 
     Private Sub BtToLeft_Click(sender As Object, e As EventArgs) Handles BtToLeft.Click
