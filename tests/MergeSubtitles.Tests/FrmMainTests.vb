@@ -18,7 +18,10 @@ Public Class FrmMainTests
 
     <Fact>
     Sub Load_SetsIconLanguageAndLinks()
-        Assert.Equal(My.Resources.Rope.Size, frm.Icon.Size)
+        Dim msForm As New IO.MemoryStream, msRope As New IO.MemoryStream
+        frm.Icon.Save(msForm)
+        My.Resources.Rope.Save(msRope)
+        Assert.Equal(msRope.ToArray, msForm.ToArray)
         Assert.Equal("en", frm.CombLanguage.Text)
         For Each lnk As LinkLabel In {frm.LinkYoutube, frm.LinkTwitter, frm.Linkpixabay}
             Assert.StartsWith("https://", CStr(lnk.Links(0).LinkData))
