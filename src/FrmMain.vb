@@ -80,7 +80,7 @@ Public Class FrmMain
         Dim strSrtArray() As String = GetStringArray(TxtSrt2.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
         If IsNothing(strSrtArray) Then Exit Sub
 
-l1:     While GetStringMark(strSrtArray(i)) = 0
+l1:     While GetStringMark(strSrtArray(i)) <> StringSort.Frame
             If i < strSrtArray.Length - 1 Then
                 i += 1
             Else
@@ -108,8 +108,9 @@ l4:         If GetStringMark(strSrtArray(i)) = StringSort.Text Then
             End If
         End If
 
-' A line break separates blocks, and scanning resumes at l1 from the first entry after this block.
-l5:     If i <= strSrtArray.Length - 1 AndAlso i <> 0 Then
+' A line break separates blocks, and scanning resumes at l1 from the first entry after this block
+' unless that entry is the last one.
+l5:     If i < strSrtArray.Length - 1 AndAlso i <> 0 Then
             strRet &= vbCrLf
             GoTo l1
         End If
@@ -142,7 +143,7 @@ l5:     If i <= strSrtArray.Length - 1 AndAlso i <> 0 Then
         Dim i As Integer = 0
         ' Both subtitle boxes must hold text, otherwise nothing changes.
         If TxtSrt1.TextLength = 0 OrElse TxtSrt2.TextLength = 0 Then Exit Sub
-        Dim strSrt1Array() As String = GetStringArray(TxtSrt1.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
+        Dim strSrt1Array() As String = GetLongSegArray(TxtSrt1.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
         If IsNothing(strSrt1Array) Then Exit Sub
 l1:     While GetStringMark(strSrt1Array(i)) <> StringSort.Text
             strRet &= strSrt1Array(i) & vbCrLf
@@ -154,7 +155,7 @@ l1:     While GetStringMark(strSrt1Array(i)) <> StringSort.Text
         End While
 
 ' If the first entry is already text, i stays 0 and the result box is set empty.
-l2:     If i <> 0 Then
+l2:     If i <> 0 AndAlso GetStringMark(strSrt1Array(i)) = StringSort.Text Then
             strRet &= strSrt1Array(i) & vbCrLf
             ' The entry just before the text line, at i - 1, is the key GetSecondSrt uses to pick
             ' the matching text from the second box.
@@ -275,7 +276,7 @@ l2:     If i <> 0 Then
     Private Sub BtBcc_Click(sender As Object, e As EventArgs) Handles BtBcc.Click
         Dim strBcc As String = "{""font_size"":0.4,""font_color"":""#FFFFFF"",""background_alpha"":0.5,""background_color"":""#9C27B0"",""Stroke"":""none"",""body"":["
         Dim i As Integer = 0
-        Dim strSegArray() As String = GetStringArray(TxtSrt1.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
+        Dim strSegArray() As String = GetLongSegArray(TxtSrt1.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
         If IsNothing(strSegArray) Then Exit Sub
 l1:     While GetStringMark(strSegArray(i)) = 0
             If i < strSegArray.Length - 1 Then
@@ -287,11 +288,12 @@ l1:     While GetStringMark(strSegArray(i)) = 0
 ' A timing line that is the last entry has no following line and adds no caption.
 l2:     If GetStringMark(strSegArray(i)) = StringSort.Frame AndAlso i < strSegArray.Length - 1 Then
             i += 1
+            ' A comma separates this caption from the one before it.
+            If strBcc.EndsWith("}") Then strBcc &= ","
             ' GetBccLine gets the timing line and the entry right after it as one caption.
             strBcc &= GetBccLine(strSegArray(i - 1), strSegArray(i))
         End If
         If i <> strSegArray.Length - 1 Then
-            strBcc &= ","
             i += 1
             GoTo l1
         End If
@@ -333,6 +335,7 @@ start:      While True
                 If GetStringMark(strSegArray(i)) <> StringSort.Text Then
                     strRet &= strSegArray(i) & vbCrLf
                     i += 1
+                    If i > strSegArray.Length - 1 Then Exit While
                     GoTo start
                 End If
 

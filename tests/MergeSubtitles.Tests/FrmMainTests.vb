@@ -45,6 +45,11 @@ Public Class FrmMainTests
         frm.TxtSrt2.Clear()
         frm.BtMerge.PerformClick()
         Assert.Equal(strMerged, frm.TxtResult.Text)
+        ' A block of two text lines in pane 1, and an index line with no block after it
+        frm.TxtSrt1.Text = strSrt.Replace("Hello", "Hello" & vbCrLf & "there") & vbCrLf & vbCrLf & "3"
+        frm.TxtSrt2.Text = strSrt.Replace("Hello", "你好").Replace("World", "世界")
+        frm.BtMerge.PerformClick()
+        Assert.Equal(strMerged.Replace("Hello", "Hello there") & vbCrLf & vbCrLf & "3" & vbCrLf, frm.TxtResult.Text)
     End Sub
 
     <Fact>
@@ -59,6 +64,13 @@ Public Class FrmMainTests
         frm.TxtSrt2.Text = strSrt
         frm.BtYouTube.PerformClick()
         Assert.Equal("00:00:01" & vbCrLf & "Hello" & vbCrLf & vbCrLf & "00:00:05" & vbCrLf & "World", frm.TxtResult.Text)
+        ' An index line with text and no timing, then one with nothing after it: clicked on another
+        ' thread, so that a hang fails the test
+        frm.TxtSrt2.Text = strSrt & vbCrLf & vbCrLf & "3" & vbCrLf & "No timing" & vbCrLf & vbCrLf & "4"
+        Dim thdClick As New Threading.Thread(Sub() frm.BtYouTube.PerformClick()) With {.IsBackground = True}
+        thdClick.Start()
+        Assert.True(thdClick.Join(10000))
+        Assert.Equal("00:00:01" & vbCrLf & "Hello" & vbCrLf & vbCrLf & "00:00:05" & vbCrLf & "World" & vbCrLf & vbCrLf, frm.TxtResult.Text)
     End Sub
 
     <Fact>
@@ -69,11 +81,32 @@ Public Class FrmMainTests
         Assert.Equal(8, frm.TxtResult.SelectionLength)
     End Sub
 
+    ' Clicks the button, and saves as the given file in the Save dialog that it shows
+    Private Sub ClickAndSaveAs(btn As Button, strFile As String)
+        Dim tmrSave As New Timer With {.Interval = 300}
+        AddHandler tmrSave.Tick, Sub()
+                                     If Application.OpenForms.Count = 1 Then Exit Sub
+                                     tmrSave.Stop()
+                                     Dim frmSave As Form = Application.OpenForms(1)
+                                     For Each ctl As Control In frmSave.Controls
+                                         If TypeOf ctl Is ComboBox AndAlso ctl.Text = "" Then ctl.Text = strFile
+                                     Next
+                                     frmSave.AcceptButton.PerformClick()
+                                 End Sub
+        tmrSave.Start()
+        btn.PerformClick()
+    End Sub
+
     <Fact>
-    Sub Bcc_LineHasSecondsAndEscapedText()
+    Sub Bcc_SavesCaptionsWithSecondsAndEscapedText()
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-        Assert.Equal("{""from"":1.5,""to"":4,""location"":2,""content"":""Say \""hi\""""}",
-                     GetBccLine("00:00:01,500 --> 00:00:04,000", "Say ""hi"""))
+        Dim strFile As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString & ".bcc")
+        ' A block of two text lines, and an index line with no block after it
+        frm.TxtSrt1.Text = strSrt.Replace("01,000", "01,500").Replace("Hello", "Say ""hi""" & vbCrLf & "there") & vbCrLf & vbCrLf & "3"
+        ClickAndSaveAs(frm.BtBcc, strFile)
+        Assert.EndsWith("""body"":[{""from"":1.5,""to"":4,""location"":2,""content"":""Say \""hi\"" there""},{""from"":5.5,""to"":6,""location"":2,""content"":""World""}]}",
+                        IO.File.ReadAllText(strFile))
+        IO.File.Delete(strFile)
     End Sub
 
     <Fact>
@@ -153,6 +186,9 @@ Public Class FrmMainTests
             Assert.Equal(strSrt.Replace("Hello", "[en] 你好").Replace("World", "[en] 世界"), frm.TxtSrt2.Text)
             Assert.Equal(Color.Black, frm.TxtSrt2.ForeColor)
             Assert.EndsWith("(testid)", frm.Text)
+            ' Pane 1 ends with an index line with no block after it
+            Translate(strSrt & vbCrLf & vbCrLf & "3", 20)
+            Assert.Equal(strSrt.Replace("Hello", "[en] Hello").Replace("World", "[en] World") & vbCrLf & vbCrLf & "3" & vbCrLf, frm.TxtSrt2.Text)
             Translate(strSrt.Replace("Hello", "♪ ♪"), 20)
             Assert.StartsWith("54009", frm.TxtSrt2.Text)
             Assert.Equal(Color.Red, frm.TxtSrt2.ForeColor)
