@@ -38,8 +38,9 @@ Public Class FrmMainTests
     <Fact>
     Sub Merge_PutsPane2TextUnderPane1Text()
         Dim strMerged As String = strSrt.Replace("Hello", "Hello" & vbCrLf & "你好").Replace("World", "World" & vbCrLf & "世界")
+        Dim strSrt2 As String = strSrt.Replace("Hello", "你好").Replace("World", "世界")
         frm.TxtSrt1.Text = strSrt
-        frm.TxtSrt2.Text = strSrt.Replace("Hello", "你好").Replace("World", "世界")
+        frm.TxtSrt2.Text = strSrt2
         frm.BtMerge.PerformClick()
         Assert.Equal(strMerged, frm.TxtResult.Text)
         frm.TxtSrt2.Clear()
@@ -47,7 +48,7 @@ Public Class FrmMainTests
         Assert.Equal(strMerged, frm.TxtResult.Text)
         ' A block of two text lines in pane 1, and an index line with no block after it
         frm.TxtSrt1.Text = strSrt.Replace("Hello", "Hello" & vbCrLf & "there") & vbCrLf & vbCrLf & "3"
-        frm.TxtSrt2.Text = strSrt.Replace("Hello", "你好").Replace("World", "世界")
+        frm.TxtSrt2.Text = strSrt2
         frm.BtMerge.PerformClick()
         Assert.Equal(strMerged.Replace("Hello", "Hello there") & vbCrLf & vbCrLf & "3" & vbCrLf, frm.TxtResult.Text)
     End Sub
@@ -61,16 +62,17 @@ Public Class FrmMainTests
 
     <Fact>
     Sub YouTube_GivesTimestampsAndText()
+        Dim strYouTube As String = "00:00:01" & vbCrLf & "Hello" & vbCrLf & vbCrLf & "00:00:05" & vbCrLf & "World"
         frm.TxtSrt2.Text = strSrt
         frm.BtYouTube.PerformClick()
-        Assert.Equal("00:00:01" & vbCrLf & "Hello" & vbCrLf & vbCrLf & "00:00:05" & vbCrLf & "World", frm.TxtResult.Text)
+        Assert.Equal(strYouTube, frm.TxtResult.Text)
         ' An index line with text and no timing, then one with nothing after it: clicked on another
         ' thread, so that a hang fails the test
         frm.TxtSrt2.Text = strSrt & vbCrLf & vbCrLf & "3" & vbCrLf & "No timing" & vbCrLf & vbCrLf & "4"
         Dim thdClick As New Threading.Thread(Sub() frm.BtYouTube.PerformClick()) With {.IsBackground = True}
         thdClick.Start()
         Assert.True(thdClick.Join(10000))
-        Assert.Equal("00:00:01" & vbCrLf & "Hello" & vbCrLf & vbCrLf & "00:00:05" & vbCrLf & "World" & vbCrLf & vbCrLf, frm.TxtResult.Text)
+        Assert.Equal(strYouTube & vbCrLf & vbCrLf, frm.TxtResult.Text)
     End Sub
 
     <Fact>
