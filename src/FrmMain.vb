@@ -377,10 +377,10 @@ start:      While True
         ' reads strCN and strDstLanguage and never the controls.
         strCN = TxtSrt1.Text
         strDstLanguage = CombLanguage.Text
-        Dim thread_UiAutomation As New System.Threading.Thread(AddressOf DoTranslate)
+        Dim thdTranslate As New System.Threading.Thread(AddressOf DoTranslate)
         InitTranslate()
         strSrcLanguage = Nothing    ' 仅第一次
-        thread_UiAutomation.Start()
+        thdTranslate.Start()
     End Sub
 
     Private Sub BtToLeft_Click(sender As Object, e As EventArgs) Handles BtToLeft.Click
