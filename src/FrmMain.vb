@@ -309,9 +309,9 @@ l2:     If GetStringMark(strSegArray(i)) = StringSort.Frame AndAlso i < strSegAr
     ' 声明一个代理 DelegateTranslate
     Public Delegate Sub DelegateTranslate()
     ' 使用代理工作
-    Private ReadOnly D_GetText As New DelegateTranslate(AddressOf Info_Event)
+    Private ReadOnly D_ShowTranslation As New DelegateTranslate(AddressOf ShowTranslation)
 
-    Public Sub Info_Event()
+    Public Sub ShowTranslation()
         TxtSrt2.Text = strRetSum
         ' Either marker anywhere in the result turns the whole box red.
         If strRetSum.Contains("Unauthorized") Or strRetSum.Contains("54009") Then
@@ -343,8 +343,8 @@ start:      While True
                 ' every later line of this run.
                 If IsNothing(strSrcLanguage) Then
                     strSrcLanguage = FindLanguage(strSegArray(i))
-                    ' With no reply from the service the method ends without calling Info_Event, so
-                    ' the second box keeps its old text.
+                    ' With no reply from the service the method ends without calling
+                    ' ShowTranslation, so the second box keeps its old text.
                     If IsNothing(strSrcLanguage) Then GoTo 2
                     If strSrcLanguage.Contains("54009") Then
                         strRet = strSrcLanguage
@@ -365,9 +365,9 @@ start:      While True
                 strRet &= vbCrLf & vbCrLf
             End While
             strRetSum = strRet
-            ' Invoke runs Info_Event on the UI thread and waits for it to finish, because this
-            ' method runs on a worker thread and must not touch controls itself.
-            Me.Invoke(D_GetText)
+            ' Invoke runs ShowTranslation on the UI thread and waits for it to finish, because
+            ' this method runs on a worker thread and must not touch controls itself.
+            Me.Invoke(D_ShowTranslation)
         End If
 2:
     End Sub
