@@ -304,7 +304,7 @@ l2:     If GetStringMark(strSegArray(i)) = StringSort.Frame AndAlso i < strSegAr
     End Sub
 
 
-    Dim strCN As String
+    Dim strSrcSrt As String
     Dim strRetSum As String
     ' 声明一个代理 DelegateTranslate
     Public Delegate Sub DelegateTranslate()
@@ -326,7 +326,7 @@ l2:     If GetStringMark(strSegArray(i)) = StringSort.Frame AndAlso i < strSegAr
         Dim strRet As String = ""
         Dim i As Integer = 0
         Dim strSrc As String
-        Dim strSegArray() As String = GetLongSegArray(strCN, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
+        Dim strSegArray() As String = GetLongSegArray(strSrcSrt, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
 
         If Not IsNothing(strSegArray) AndAlso strSegArray.Length <> 0 Then
 start:      While True
@@ -374,8 +374,8 @@ start:      While True
 
     Private Sub BtToEn_Click(sender As Object, e As EventArgs) Handles BtToEn.Click
         ' The control values are copied into fields before the thread starts, because the worker
-        ' reads strCN and strDstLanguage and never the controls.
-        strCN = TxtSrt1.Text
+        ' reads strSrcSrt and strDstLanguage and never the controls.
+        strSrcSrt = TxtSrt1.Text
         strDstLanguage = CombLanguage.Text
         Dim thdTranslate As New System.Threading.Thread(AddressOf DoTranslate)
         InitTranslate()
