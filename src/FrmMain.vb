@@ -325,7 +325,6 @@ l2:     If GetStringMark(strSegArray(i)) = StringSort.Frame AndAlso i < strSegAr
     Private Sub DoTranslate()
         Dim strRet As String = ""
         Dim i As Integer = 0
-        Dim strSrc As String
         Dim strSegArray() As String = GetLongSegArray(strSrcSrt, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
 
         If Not IsNothing(strSegArray) AndAlso strSegArray.Length <> 0 Then
@@ -353,8 +352,7 @@ start:      While True
                 End If
 
                 ' 翻译这段字幕
-                strSrc = strSegArray(i)
-                strRet &= TranslateNow(strSrc, strSrcLanguage, strDstLanguage)
+                strRet &= TranslateNow(strSegArray(i), strSrcLanguage, strDstLanguage)
 
                 ' On an "Unauthorized" reply translation stops, and the partial result including
                 ' that reply is shown.
