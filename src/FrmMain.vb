@@ -278,7 +278,7 @@ l2:     If i <> 0 AndAlso GetStringMark(strSrt1Array(i)) = StringSort.Text Then
         Dim i As Integer = 0
         Dim strSegArray() As String = GetLongSegArray(TxtSrt1.Text, vbCrLf, StringSplitOptions.RemoveEmptyEntries)
         If IsNothing(strSegArray) Then Exit Sub
-l1:     While GetStringMark(strSegArray(i)) = 0
+l1:     While GetStringMark(strSegArray(i)) = StringSort.Number
             If i < strSegArray.Length - 1 Then
                 i += 1
             Else
