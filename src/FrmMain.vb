@@ -194,7 +194,7 @@ l2:     If i <> 0 AndAlso GetStringMark(strSrt1Array(i)) = StringSort.Text Then
         End If
     End Sub
 
-    Private Sub LinkYoutube_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkYoutube.LinkClicked, Linkpixabay.LinkClicked, LinkTwitter.LinkClicked
+    Private Sub Link_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkYoutube.LinkClicked, Linkpixabay.LinkClicked, LinkTwitter.LinkClicked
         Process.Start(CStr(e.Link.LinkData))
     End Sub
 
